@@ -1,0 +1,135 @@
+Imports System.IO
+Imports System.Threading
+Imports MySql.Data.MySqlClient
+
+''' <summary>
+''' Runs the program as its start does, against a test database built from the shipped schema,
+''' on one UI thread; answers the message boxes a test expects and records their texts.
+''' </summary>
+Public Module Harness
+    Public Const TestDatabase As String = "beldelia_test"
+    Private mUiThread As Thread
+    Private mHost As Form
+    Private ReadOnly mReady As New ManualResetEvent(False)
+    ''' <summary>The texts of the message boxes shown, in order.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>The answers given to the next message boxes; OK when none is left.</summary>
+    Public ReadOnly Answers As New Queue(Of DialogResult)
+
+    ''' <summary>Runs the action on the UI thread, with the message-box answerer on.</summary>
+    Public Sub Ui(ByVal action As Action)
+        If mUiThread Is Nothing Then StartUi()
+        Dim failure As Exception = Nothing
+        mHost.Invoke(New Action(Sub()
+                                    Try
+                                        action()
+                                    Catch ex As Exception
+                                        failure = ex
+                                    End Try
+                                End Sub))
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Public Function Ui(Of T)(ByVal f As Func(Of T)) As T
+        Dim result As T
+        Ui(Sub() result = f())
+        Return result
+    End Function
+
+    Private Sub StartUi()
+        mUiThread = New Thread(Sub()
+                                   mHost = New Form With {.ShowInTaskbar = False, .Opacity = 0}
+                                   Dim answerer As New System.Windows.Forms.Timer With {.Interval = 50}
+                                   AddHandler answerer.Tick, AddressOf AnswerMessageBoxes
+                                   answerer.Start()
+                                   AddHandler mHost.Load, Sub() mReady.Set()
+                                   Application.Run(mHost)
+                               End Sub)
+        mUiThread.SetApartmentState(ApartmentState.STA)
+        mUiThread.IsBackground = True
+        mUiThread.Start()
+        mReady.WaitOne()
+    End Sub
+
+    Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible Then Continue For
+            Dim textField = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Messages.Add(CStr(textField.GetValue(f)))
+            f.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
+        Next
+    End Sub
+
+    ''' <summary>The last message box text, or "" when none was shown.</summary>
+    Public Function LastMessage() As String
+        Return If(Messages.Count > 0, Messages(Messages.Count - 1), "")
+    End Function
+
+    ''' <summary>Answers the coming message boxes in order.</summary>
+    Public Sub Answer(ParamArray results() As DialogResult)
+        Answers.Clear()
+        Messages.Clear()
+        For Each r As DialogResult In results
+            Answers.Enqueue(r)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Builds the test database afresh from src/Database/schema.sql, points DatabaseOption.txt at
+    ''' it and runs the program's start.
+    ''' </summary>
+    Public Sub FreshStart()
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        Using conn As New MySqlConnection("Server=localhost;Uid=beldelia;Pwd=beldelia;CharSet=utf8mb4;SslMode=None;AllowUserVariables=True")
+            conn.Open()
+            Dim sql As String = "DROP DATABASE IF EXISTS " & TestDatabase & "; CREATE DATABASE " & TestDatabase &
+                                " CHARACTER SET utf8mb4; USE " & TestDatabase & ";" & File.ReadAllText(Path.Combine(dir, "Database", "schema.sql"))
+            Using cmd As New MySqlCommand(sql, conn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        File.WriteAllLines(Path.Combine(dir, "DatabaseOption.txt"),
+                           {"2", "", "localhost", TestDatabase, "", "beldelia", "0", "S", "beldelia"})
+        Ui(Sub()
+               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                   If f IsNot mHost Then f.Close()
+               Next
+               StartProgram()
+           End Sub)
+    End Sub
+
+    ''' <summary>Runs SQL on the test database and returns the first column of the first row.</summary>
+    Public Function Sql(ByVal text As String) As Object
+        Using conn As New MySqlConnection(myStrConn)
+            conn.Open()
+            Using cmd As New MySqlCommand(text, conn)
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>The main window, as the start shows it (its default instance).</summary>
+    Public Function MainWindow() As Frm_main
+        Dim f As Frm_main = Global.BeldeLia.My.MyProject.Forms.Frm_main
+        If Not f.Visible Then f.Show()
+        Return f
+    End Function
+
+    ''' <summary>Presses the main window's entry and returns the form it opened.</summary>
+    Public Function OpenFromMain(Of T As Form)(ByVal entry As Button) As T
+        entry.PerformClick()
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+End Module
+
+Public Module Gestures
+    ''' <summary>The user leaves the control (its Leave event).</summary>
+    Public Sub LeaveControl(ByVal c As Control)
+        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The user presses a key on the form (KeyPreview sends it to the form first).</summary>
+    Public Sub PressKey(ByVal f As Form, ByVal key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {New KeyEventArgs(key)})
+    End Sub
+End Module
