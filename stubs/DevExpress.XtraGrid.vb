@@ -615,11 +615,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If e.RowIndex < 0 OrElse Not IsButtonEdit(c) Then Return
             If e.X < Grid.Columns(e.ColumnIndex).Width - ButtonWidth - 1 Then Return
             mFocused = e.RowIndex
-            PressButton(c)
-        End Sub
-
-        Private Sub PressButton(ByVal column As GridColumn)
-            CType(column.ColumnEdit, RepositoryItemButtonEdit).PerformButtonClick(Me)
+            CType(c.ColumnEdit, RepositoryItemButtonEdit).PerformButtonClick(Me)
         End Sub
     End Class
 End Namespace

@@ -51,7 +51,20 @@ Public Module Harness
         mReady.WaitOne()
     End Sub
 
+    Private ReadOnly mDialogs As New List(Of KeyValuePair(Of Type, Action(Of Form)))
+
+    ''' <summary>Runs the action on the next dialog of type T that opens (to fill it and close it).</summary>
+    Public Sub OnDialog(Of T As Form)(ByVal action As Action(Of T))
+        mDialogs.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) action(CType(f, T))))
+    End Sub
+
     Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each d In mDialogs.ToList()
+            Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.GetType() Is d.Key AndAlso x.Visible)
+            If f Is Nothing Then Continue For
+            mDialogs.Remove(d)
+            d.Value.Invoke(f)
+        Next
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible Then Continue For
             Dim textField = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
@@ -68,6 +81,7 @@ Public Module Harness
     ''' <summary>Answers the coming message boxes in order.</summary>
     Public Sub Answer(ParamArray results() As DialogResult)
         Answers.Clear()
+        mDialogs.Clear()
         Messages.Clear()
         For Each r As DialogResult In results
             Answers.Enqueue(r)
@@ -130,6 +144,69 @@ Public Module Gestures
 
     ''' <summary>The user presses a key on the form (KeyPreview sends it to the form first).</summary>
     Public Sub PressKey(ByVal f As Form, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {New KeyEventArgs(key)})
+        Raise(f, "OnKeyDown", New KeyEventArgs(key))
+    End Sub
+
+    Private Sub Raise(ByVal c As Object, ByVal method As String, ByVal args As Object)
+        c.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public,
+                              Nothing, {args.GetType()}, Nothing).Invoke(c, {args})
+    End Sub
+
+    ''' <summary>The grid's cells as the user sees them.</summary>
+    Public Function Cells(ByVal grid As DevExpress.XtraGrid.GridControl) As DataGridView
+        Return CType(grid.Controls(0), DataGridView)
+    End Function
+
+    Private Function ColumnIndex(ByVal g As DataGridView, ByVal field As String) As Integer
+        For Each c As DataGridViewColumn In g.Columns
+            If c.DataPropertyName = field Then Return c.Index
+        Next
+        Throw New ArgumentException("no column " & field)
+    End Function
+
+    ''' <summary>The user goes to the cell and types the text into it.</summary>
+    Public Sub TypeInCell(ByVal grid As DevExpress.XtraGrid.GridControl, ByVal row As Integer, ByVal field As String, ByVal text As String)
+        Dim g As DataGridView = Cells(grid)
+        g.CurrentCell = g.Rows(row).Cells(ColumnIndex(g, field))
+        Assert.True(g.BeginEdit(True), "the cell " & field & " takes no typing")
+        g.EditingControl.Text = text
+        g.NotifyCurrentCellDirty(True)
+        g.EndEdit()
+    End Sub
+
+    ''' <summary>The user picks an item of the cell's list.</summary>
+    Public Sub PickInCell(ByVal grid As DevExpress.XtraGrid.GridControl, ByVal row As Integer, ByVal field As String, ByVal index As Integer)
+        Dim g As DataGridView = Cells(grid)
+        g.CurrentCell = g.Rows(row).Cells(ColumnIndex(g, field))
+        Assert.True(g.BeginEdit(True))
+        CType(g.EditingControl, ComboBox).SelectedIndex = index
+        g.EndEdit()
+    End Sub
+
+    ''' <summary>The user clicks the cell (for a check box, ticks or unticks it).</summary>
+    Public Sub ClickCell(ByVal grid As DevExpress.XtraGrid.GridControl, ByVal row As Integer, ByVal field As String)
+        Dim g As DataGridView = Cells(grid)
+        Dim col As Integer = ColumnIndex(g, field)
+        g.CurrentCell = g.Rows(row).Cells(col)
+        Dim mouse As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
+        Raise(g, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(col, row, 5, 5, mouse))
+        Raise(g, "OnCellContentClick", New DataGridViewCellEventArgs(col, row))
+        Raise(g, "OnClick", mouse)
+    End Sub
+
+    ''' <summary>The user presses the button at the right of the cell.</summary>
+    Public Sub PressCellButton(ByVal grid As DevExpress.XtraGrid.GridControl, ByVal row As Integer, ByVal field As String)
+        Dim g As DataGridView = Cells(grid)
+        Dim col As Integer = ColumnIndex(g, field)
+        g.CurrentCell = g.Rows(row).Cells(col)
+        Dim x As Integer = g.Columns(col).Width - 5
+        Raise(g, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(col, row, x, 5, New MouseEventArgs(MouseButtons.Left, 1, x, 5, 0)))
+    End Sub
+
+    ''' <summary>The user double-clicks the row.</summary>
+    Public Sub DoubleClickRow(ByVal grid As DevExpress.XtraGrid.GridControl, ByVal row As Integer)
+        Dim g As DataGridView = Cells(grid)
+        g.CurrentCell = g.Rows(row).Cells(0)
+        Raise(g, "OnDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0))
     End Sub
 End Module
