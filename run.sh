@@ -30,6 +30,6 @@ case "$1" in
   test)
     database
     dotnet build tests/BeldeLia.Tests.vbproj -c Release -v q -nologo
-    cd tests/bin/Release/net48 && onscreen mono xunit.console.exe BeldeLia.Tests.dll -noshadow -parallel none "${@:2}" ;;
+    cd tests/bin/Release/net48 && onscreen mono xunit.console.exe BeldeLia.Tests.dll -noshadow -noappdomain -parallel none "${@:2}" ;;
   *) echo "usage: bash run.sh start|test"; exit 2 ;;
 esac

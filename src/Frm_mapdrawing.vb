@@ -608,7 +608,7 @@ Public Class Frm_mapdrawing
         End Select
 
         Dim myFileReport As New Stimulsoft.Report.StiReport
-        Dim myReportfile As String = myReportPath & "\Rep_mapdrawing.mrt "
+        Dim myReportfile As String = myReportPath & "\Rep_mapdrawing.mrt"
         Dim mySQLStr As String = ""
 
         Try

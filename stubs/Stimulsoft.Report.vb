@@ -1,7 +1,7 @@
 ' Stand-in for Stimulsoft.Report (the report engine is not to be had here). StiReport loads a
-' template file, keeps the variables and the registered DataSet, and Show / Design open a plain
-' window that lists the variables and every registered table's rows.
-Imports System.IO
+' template file (an XML <Report Name= Title=> that names its variables and data sources), keeps
+' the variables and the registered DataSet, and Show / Design open a plain window that lists the
+' variables and every registered table's rows.
 
 Namespace Stimulsoft.Report
     Public Enum StiReportLanguageType
@@ -12,20 +12,22 @@ Namespace Stimulsoft.Report
     Public Class StiReport
         Private ReadOnly mVariables As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         Public Property ScriptLanguage As StiReportLanguageType
-        ''' <summary>The template's path and text, as Load read them.</summary>
+        ''' <summary>The template's path and title, as Load read them.</summary>
         Public ReadOnly Property ReportFile As String = ""
-        Public ReadOnly Property Template As String = ""
+        Public ReadOnly Property Title As String = ""
         ''' <summary>The DataSet given to RegData.</summary>
         Public ReadOnly Property Data As DataSet
 
         ''' <summary>Reads the template; a missing file throws, as the real engine does.</summary>
         Public Sub Load(ByVal path As String)
-            _Template = File.ReadAllText(path)
+            Dim doc As New Xml.XmlDocument
+            doc.Load(path)
+            _Title = doc.DocumentElement.GetAttribute("Title")
             _ReportFile = path
         End Sub
 
         Public Function Compile() As Boolean
-            Return _Template.Length > 0
+            Return _ReportFile.Length > 0
         End Function
 
         Default Public Property Item(ByVal name As String) As Object
@@ -52,7 +54,7 @@ Namespace Stimulsoft.Report
         End Sub
 
         Private Sub OpenWindow(ByVal design As Boolean)
-            Dim f As New Form With {.Text = If(design, "Designer - ", "Preview - ") & System.IO.Path.GetFileName(_ReportFile),
+            Dim f As New Form With {.Text = If(design, "Designer - ", "Preview - ") & _Title,
                                    .Size = New Size(800, 600), .Tag = Me}
             Dim tabs As New TabControl With {.Dock = DockStyle.Fill}
             Dim vars As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .Name = "Variables"}

@@ -210,3 +210,18 @@ Public Module Gestures
         Raise(g, "OnDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0))
     End Sub
 End Module
+
+Public Module Reports
+    ''' <summary>The report of the newest report window (preview or designer).</summary>
+    Public Function LastReport() As Stimulsoft.Report.StiReport
+        Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) TypeOf x.Tag Is Stimulsoft.Report.StiReport)
+        Assert.NotNull(f)
+        Return CType(f.Tag, Stimulsoft.Report.StiReport)
+    End Function
+
+    Public Sub CloseReports()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x.Tag Is Stimulsoft.Report.StiReport).ToList()
+            f.Close()
+        Next
+    End Sub
+End Module
