@@ -390,6 +390,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler g.CellMouseClick, AddressOf Grid_CellMouseClick
             AddHandler g.CellPainting, AddressOf Grid_CellPainting
             AddHandler g.CurrentCellDirtyStateChanged, AddressOf Grid_DirtyStateChanged
+            AddHandler g.CellFormatting, AddressOf Grid_CellFormatting
             AddHandler g.DataError, Sub(s, e) e.ThrowException = False
             AddHandler g.Click, Sub(s, e) If GridControl.MainView Is Me Then RaiseEvent Click(Me, e)
             AddHandler g.DoubleClick, Sub(s, e) If GridControl.MainView Is Me Then RaiseEvent DoubleClick(Me, e)
@@ -460,7 +461,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             col.HeaderText = c.Caption
             col.Width = c.Width
             col.SortMode = DataGridViewColumnSortMode.NotSortable
-            col.ReadOnly = c.OptionsColumn.ReadOnly OrElse Not c.OptionsColumn.AllowEdit OrElse Not c.OptionsColumn.AllowFocus
             col.Tag = c
             Dim fmt As String = c.DisplayFormat.FormatString
             Dim te As RepositoryItemTextEdit = TryCast(c.ColumnEdit, RepositoryItemTextEdit)
@@ -588,8 +588,23 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If c Is Nothing OrElse e.RowIndex < 0 Then Return
             mFocused = e.RowIndex
             Dim chk As RepositoryItemCheckEdit = TryCast(c.ColumnEdit, RepositoryItemCheckEdit)
-            If chk IsNot Nothing Then chk.PerformCheckedChanged(Me)
+            If chk IsNot Nothing Then
+                ' The check box hands back True or False; the row keeps ValueChecked or ValueUnchecked.
+                Dim row As DataRow = mRows(e.RowIndex).Row
+                Dim ticked As Boolean
+                If Boolean.TryParse(Convert.ToString(row(c.FieldName)), ticked) Then row(c.FieldName) = If(ticked, chk.ValueChecked, chk.ValueUnchecked)
+                chk.PerformCheckedChanged(Me)
+            End If
             RaiseEvent CellValueChanged(Me, New CellValueChangedEventArgs(e.RowIndex, c, GetRowCellValue(e.RowIndex, c)))
+        End Sub
+
+        ' A check box shows ticked for ValueChecked.
+        Private Sub Grid_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs)
+            Dim c As GridColumn = ColumnOf(e.ColumnIndex)
+            Dim chk As RepositoryItemCheckEdit = If(c Is Nothing, Nothing, TryCast(c.ColumnEdit, RepositoryItemCheckEdit))
+            If chk Is Nothing Then Return
+            e.Value = Object.Equals(e.Value, chk.ValueChecked)
+            e.FormattingApplied = True
         End Sub
 
         Private Sub Grid_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs)
@@ -597,6 +612,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If c Is Nothing Then Return
             Dim args As New CustomRowCellEditEventArgs(e.RowIndex, c, c.ColumnEdit)
             RaiseEvent CustomRowCellEdit(Me, args)
+            ' The column's options are read as they are now: the code changes them as it goes.
+            If c.OptionsColumn.ReadOnly OrElse Not c.OptionsColumn.AllowEdit OrElse Not c.OptionsColumn.AllowFocus Then e.Cancel = True
             If args.RepositoryItem IsNot Nothing AndAlso args.RepositoryItem.ReadOnly Then e.Cancel = True
         End Sub
 

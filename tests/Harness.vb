@@ -20,13 +20,17 @@ Public Module Harness
     Public Sub Ui(ByVal action As Action)
         If mUiThread Is Nothing Then StartUi()
         Dim failure As Exception = Nothing
-        mHost.Invoke(New Action(Sub()
-                                    Try
-                                        action()
-                                    Catch ex As Exception
-                                        failure = ex
-                                    End Try
-                                End Sub))
+        Dim done As IAsyncResult = mHost.BeginInvoke(New Action(Sub()
+                                                                 Try
+                                                                     action()
+                                                                 Catch ex As Exception
+                                                                     failure = ex
+                                                                 End Try
+                                                             End Sub))
+        If Not done.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(60)) Then Throw New TimeoutException("the program did not come back: " &
+            CStr(mHost.Invoke(New Func(Of String)(Function() String.Join("; ", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType().Name & " " & x.Text & " " & x.Visible))))))
+        If DialogFailures.Count > 0 Then failure = DialogFailures(0)
+        DialogFailures.Clear()
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
@@ -51,6 +55,7 @@ Public Module Harness
         mReady.WaitOne()
     End Sub
 
+    Public ReadOnly DialogFailures As New List(Of Exception)
     Private ReadOnly mDialogs As New List(Of KeyValuePair(Of Type, Action(Of Form)))
 
     ''' <summary>Runs the action on the next dialog of type T that opens (to fill it and close it).</summary>
@@ -63,7 +68,16 @@ Public Module Harness
             Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.GetType() Is d.Key AndAlso x.Visible)
             If f Is Nothing Then Continue For
             mDialogs.Remove(d)
-            d.Value.Invoke(f)
+            ' Run from the dialog's own message loop, so that this timer keeps answering the
+            ' message boxes the action raises.
+            mHost.BeginInvoke(New Action(Sub()
+                                             Try
+                                                 d.Value.Invoke(f)
+                                             Catch ex As Exception
+                                                 DialogFailures.Add(ex)
+                                                 f.Close()
+                                             End Try
+                                         End Sub))
         Next
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible Then Continue For
@@ -192,6 +206,28 @@ Public Module Gestures
         Raise(g, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(col, row, 5, 5, mouse))
         Raise(g, "OnCellContentClick", New DataGridViewCellEventArgs(col, row))
         Raise(g, "OnClick", mouse)
+    End Sub
+
+    ''' <summary>The user ticks or unticks the check box in the cell.</summary>
+    Public Sub TickCell(ByVal grid As DevExpress.XtraGrid.GridControl, ByVal row As Integer, ByVal field As String)
+        Dim g As DataGridView = Cells(grid)
+        g.CurrentCell = g.Rows(row).Cells(ColumnIndex(g, field))
+        Assert.True(g.BeginEdit(True), "the cell " & field & " takes no tick")
+        Dim cell As IDataGridViewEditingCell = CType(g.CurrentCell, IDataGridViewEditingCell)
+        Dim column As DataGridViewCheckBoxColumn = CType(g.Columns(g.CurrentCell.ColumnIndex), DataGridViewCheckBoxColumn)
+        cell.EditingCellFormattedValue = Not Object.Equals(g.CurrentCell.Value, column.TrueValue)
+        g.NotifyCurrentCellDirty(True)
+        g.EndEdit()
+    End Sub
+
+    ''' <summary>Lets the program run (its timers too) until the condition holds.</summary>
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(10)
+        Do Until condition() OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.True(condition(), "waited in vain")
     End Sub
 
     ''' <summary>The user presses the button at the right of the cell.</summary>
