@@ -63,7 +63,19 @@ Public Module Harness
         mDialogs.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) action(CType(f, T))))
     End Sub
 
+    ''' <summary>As OnDialog, for a dialog whose class the tests cannot name (the file dialog).</summary>
+    Public Sub OnDialogNamed(ByVal typeName As String, ByVal action As Action(Of Form))
+        mNamedDialogs.Add(New KeyValuePair(Of String, Action(Of Form))(typeName, action))
+    End Sub
+    Private ReadOnly mNamedDialogs As New List(Of KeyValuePair(Of String, Action(Of Form)))
+
     Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each d In mNamedDialogs.ToList()
+            Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.GetType().Name = d.Key AndAlso x.Visible)
+            If f Is Nothing Then Continue For
+            mNamedDialogs.Remove(d)
+            mHost.BeginInvoke(New Action(Sub() d.Value.Invoke(f)))
+        Next
         For Each d In mDialogs.ToList()
             Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.GetType() Is d.Key AndAlso x.Visible)
             If f Is Nothing Then Continue For
@@ -96,6 +108,7 @@ Public Module Harness
     Public Sub Answer(ParamArray results() As DialogResult)
         Answers.Clear()
         mDialogs.Clear()
+        mNamedDialogs.Clear()
         Messages.Clear()
         For Each r As DialogResult In results
             Answers.Enqueue(r)
@@ -123,8 +136,20 @@ Public Module Harness
                    If f IsNot mHost Then f.Close()
                Next
                StartProgram()
+               LogIn("ADMIN", "admin")
            End Sub)
     End Sub
+
+    ''' <summary>Logs in through the login dialog, as the start does; True when admitted.</summary>
+    Public Function LogIn(ByVal user As String, ByVal password As String) As Boolean
+        Using f As New Frm_login
+            f.Show()
+            f.TxtUsercode.Text = user
+            f.TxtPasswords.Text = password
+            f.BtnOk.PerformClick()
+            Return f.DialogResult = DialogResult.OK
+        End Using
+    End Function
 
     ''' <summary>Runs SQL on the test database and returns the first column of the first row.</summary>
     Public Function Sql(ByVal text As String) As Object

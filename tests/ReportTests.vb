@@ -52,7 +52,7 @@ Public Class ReportTests
                counts.Add(PrintAndDesign(OpenFromMain(Of Frm_gjtemp)(main.BtnGjtemp), "Rep_gjtemp.mrt", "View_gjtemp"))
                counts.Add(PrintAndDesign(OpenFromMain(Of Frm_usercode)(main.BtnUsercode), "Rep_usercode.mrt", "Usercode"))
            End Sub)
-        Assert.Equal({12, 1, 1, 2, 2, 2}, counts.ToArray())
+        Assert.Equal({12, 1, 1, 2, 2, 3}, counts.ToArray())
         Assert.Equal(5L, Sql("Select Count(*) From Logdata Where Action='P'"))
     End Sub
 

@@ -210,3 +210,8 @@ CREATE OR REPLACE VIEW View_mapcode AS
 INSERT INTO Company (Companyname, Companyshortname, Datebegin, Levelcalc, Cleartext, Seekauto, Formcolor)
   SELECT 'บริษัท ตัวอย่าง จำกัด', 'ตัวอย่าง', '2026-01-01', 1, 'Y', 'Y', '3' FROM DUAL
   WHERE NOT EXISTS (SELECT * FROM Company);
+
+-- The first user, so that a new install can log in: ADMIN, password admin.
+INSERT INTO Usercode (Usercode, Username, Prguser, Passwords)
+  SELECT 'ADMIN', 'ผู้ดูแลระบบ', 'Y', 'admin' FROM DUAL
+  WHERE NOT EXISTS (SELECT * FROM Usercode);

@@ -13,6 +13,8 @@ Namespace My
         <Global.System.Diagnostics.DebuggerStepThrough()> _
         Protected Overrides Sub OnCreateMainForm()
             StartProgram()
+            ' Nobody is admitted without a user code and password that match a user with rights.
+            If New Global.BeldeLia.Frm_login().ShowDialog() <> System.Windows.Forms.DialogResult.OK Then End
             Me.MainForm = Global.BeldeLia.Frm_main
         End Sub
     End Class
