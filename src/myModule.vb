@@ -289,33 +289,128 @@ Public Module myModule
     End Function
 
     '----------------------------------------------------------
-    '--------    Language files   ------------------------------
+    '--------    Language files: Language\<form name>.ns beside the program
     '----------------------------------------------------------
+    ' One line per text: a tag, the control's name, then the text (which may hold commas). CMB
+    ' lines carry the item's position before its text, since the forms empty their lists first.
+    ' MSG lines (MSG,<key>,<text>) are the user's own: each form's SetLanguage names its keys.
+
+    Private Function LanguageFile(ByVal frm As Form) As String
+        Return Path.Combine(Application.StartupPath, "Language", frm.Name & ".ns")
+    End Function
+
+    Private Sub AddControlLines(ByVal mLines As List(Of String), ByVal mParent As Control)
+        For Each c As Control In mParent.Controls
+            If TypeOf c Is GridControl Then Continue For
+            If TypeOf c Is Label Then mLines.Add("LAB," & c.Name & "," & c.Text)
+            If TypeOf c Is Button Then mLines.Add("BTN," & c.Name & "," & c.Text)
+            If TypeOf c Is CheckBox Then mLines.Add("CKB," & c.Name & "," & c.Text)
+            If TypeOf c Is GroupBox Then mLines.Add("GRB," & c.Name & "," & c.Text)
+            If TypeOf c Is TabPage Then mLines.Add("TAB," & c.Name & "," & c.Text)
+            If TypeOf c Is RadioButton Then mLines.Add("RBT," & c.Name & "," & c.Text)
+            If TypeOf c Is ComboBox Then
+                Dim mCombo As ComboBox = c
+                For i As Integer = 0 To mCombo.Items.Count - 1
+                    mLines.Add("CMB," & c.Name & "," & i & "," & mCombo.GetItemText(mCombo.Items(i)))
+                Next
+            End If
+            If TypeOf c Is ToolStrip Then
+                For Each mItem As ToolStripItem In CType(c, ToolStrip).Items
+                    If Not TypeOf mItem Is ToolStripSeparator Then mLines.Add("TST," & mItem.Name & "," & mItem.Text)
+                Next
+            End If
+            AddControlLines(mLines, c)
+        Next
+    End Sub
+
+    Private Sub AddGridLines(ByVal mLines As List(Of String), ByVal mParent As Control, ByVal grid As GridControl)
+        For Each c As Control In mParent.Controls
+            Dim mGrid As GridControl = TryCast(c, GridControl)
+            If mGrid Is Nothing Then
+                AddGridLines(mLines, c, grid)
+                Continue For
+            End If
+            ' The main grid is GRD; another one takes the rest of its name, GridControlGL giving GRDGL.
+            Dim mTag As String = "GRD" & If(mGrid Is grid, "", mGrid.Name.Replace("GridControl", ""))
+            Dim mView As GridView = TryCast(mGrid.MainView, GridView)
+            If mView Is Nothing Then Continue For
+            For Each mColumn As DevExpress.XtraGrid.Columns.GridColumn In mView.Columns
+                mLines.Add(mTag & "," & mColumn.Name & "," & mColumn.Caption)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>Writes the form's language file from its own texts when the file is missing.</summary>
     Public Sub CreateLanguageFileNoGrid(ByVal frm As Form, ByVal tab As TabControl)
+        CreateLanguageFileWithGrid(frm, tab, Nothing)
     End Sub
 
     Public Sub CreateLanguageFileWithGrid(ByVal frm As Form, ByVal tab As TabControl, ByVal grid As GridControl)
+        Dim mFilename As String = LanguageFile(frm)
+        If File.Exists(mFilename) Then Exit Sub
+        Dim mLines As New List(Of String)
+        mLines.Add("FRM," & frm.Name & "," & frm.Text)
+        AddControlLines(mLines, frm)
+        If grid IsNot Nothing Then AddGridLines(mLines, frm, grid)
+        Directory.CreateDirectory(Path.GetDirectoryName(mFilename))
+        File.WriteAllLines(mFilename, mLines.ConvertAll(Function(x) x.Replace(vbCr, " ").Replace(vbLf, " ")))
     End Sub
 
+    ''' <summary>The text of a line: every field from the given one on, commas kept.</summary>
+    Private Function LineText(ByVal mWords() As String, ByVal mFirst As Integer) As String
+        If mWords.Length <= mFirst Then Return ""
+        Return String.Join(",", mWords, mFirst, mWords.Length - mFirst)
+    End Function
+
+    Private Function FindControl(ByVal frm As Form, ByVal mName As String) As Control
+        Dim mFound() As Control = frm.Controls.Find(mName, True)
+        Return If(mFound.Length > 0, mFound(0), Nothing)
+    End Function
+
     Public Sub ShowLangText(ByVal frm As Form, ByVal tab As TabControl, ByVal tip As ToolTip, ByVal mWords() As String)
+        Dim c As Control = FindControl(frm, mWords(1))
+        If c IsNot Nothing Then c.Text = LineText(mWords, 2)
     End Sub
 
     Public Sub ShowLangRadio(ByVal frm As Form, ByVal tab As TabControl, ByVal mWords() As String)
+        ShowLangText(frm, tab, Nothing, mWords)
     End Sub
 
     Public Sub ShowLangCombo(ByVal frm As Form, ByVal tab As TabControl, ByVal mWords() As String)
+        Dim mCombo As ComboBox = TryCast(FindControl(frm, mWords(1)), ComboBox)
+        If mCombo Is Nothing OrElse mWords.Length < 3 Then Exit Sub
+        Dim i As Integer = Val(mWords(2))
+        Dim mText As String = LineText(mWords, 3)
+        If i < mCombo.Items.Count Then
+            mCombo.Items(i) = mText
+        Else
+            mCombo.Items.Add(mText)
+        End If
     End Sub
 
     Public Sub ShowLangForm(ByVal frm As Form, ByVal mWords() As String)
+        frm.Text = LineText(mWords, 2)
     End Sub
 
     Public Sub ShowLangToolStrip(ByVal frm As Form, ByVal mWords() As String)
+        ShowLangToolStripIn(frm, mWords)
+    End Sub
+
+    Private Sub ShowLangToolStripIn(ByVal mParent As Control, ByVal mWords() As String)
+        For Each c As Control In mParent.Controls
+            Dim mStrip As ToolStrip = TryCast(c, ToolStrip)
+            If mStrip IsNot Nothing AndAlso mStrip.Items.ContainsKey(mWords(1)) Then mStrip.Items(mWords(1)).Text = LineText(mWords, 2)
+            ShowLangToolStripIn(c, mWords)
+        Next
     End Sub
 
     Public Sub ShowLangGrid(ByVal frm As Form, ByVal view As GridView, ByVal mWords() As String)
+        For Each mColumn As DevExpress.XtraGrid.Columns.GridColumn In view.Columns
+            If mColumn.Name = mWords(1) Then mColumn.Caption = LineText(mWords, 2)
+        Next
     End Sub
 
     Public Function ShowLangMSG(ByVal mKey As String, ByVal mWords() As String) As String
-        Return If(mWords.Length > 2, mWords(2), "")
+        Return LineText(mWords, 2)
     End Function
 End Module

@@ -159,7 +159,16 @@ Namespace DevExpress.XtraGrid.Columns
             Summary = New GridColumnSummaryItemCollection(Me)
         End Sub
 
-        Public Property Caption As String = ""
+        Private mCaption As String = ""
+        Public Property Caption As String
+            Get
+                Return mCaption
+            End Get
+            Set(ByVal v As String)
+                mCaption = v
+                If View IsNot Nothing Then View.LayoutColumns()
+            End Set
+        End Property
         Public Property FieldName As String = ""
         Public Property Name As String = ""
         Public Property ColumnEdit As RepositoryItem

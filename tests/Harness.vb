@@ -129,6 +129,7 @@ Public Module Harness
                 cmd.ExecuteNonQuery()
             End Using
         End Using
+        If Directory.Exists(Path.Combine(dir, "Language")) Then Directory.Delete(Path.Combine(dir, "Language"), True)
         File.WriteAllLines(Path.Combine(dir, "DatabaseOption.txt"),
                            {"2", "", "localhost", TestDatabase, "", "beldelia", "0", "S", "beldelia"})
         Ui(Sub()

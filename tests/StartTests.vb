@@ -12,7 +12,10 @@ Public Class StartTests
         Ui(Sub()
                Dim main As Frm_main = MainWindow()
                Answer()
+               ' The second round opens each form with the language file the first round wrote.
                For Each entry As Button In {main.BtnCompany, main.BtnUsercode, main.BtnAcccode, main.BtnDepreciation, main.BtnMapdrawing,
+                                            main.BtnMapcode, main.BtnGj, main.BtnGjtemp, main.BtnCloseacc, main.BtnRepglmoney,
+                                            main.BtnCompany, main.BtnUsercode, main.BtnAcccode, main.BtnDepreciation, main.BtnMapdrawing,
                                             main.BtnMapcode, main.BtnGj, main.BtnGjtemp, main.BtnCloseacc, main.BtnRepglmoney}
                    Dim before As Integer = Application.OpenForms.Count
                    entry.PerformClick()
