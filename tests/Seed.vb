@@ -11,6 +11,18 @@ Public Module Seed
             "('5102','ค่าเช่า','5',2,'S','5000','ค่าใช้จ่าย')")
     End Sub
 
+    ''' <summary>March 2026 in the ledger: capital, a sale, wages, equipment, depreciation, drawings.</summary>
+    Public Sub Postings()
+        Dim n As Integer = 0
+        For Each p As String() In {New String() {"1101", "3101", "10000"}, New String() {"1101", "4101", "5000"}, New String() {"5101", "1101", "2000"},
+                                   New String() {"1201", "1101", "3000"}, New String() {"5102", "1202", "500"}, New String() {"3102", "1101", "1000"}}
+            n += 1
+            Sql("Insert Into GJhead (ID,Days,Totaldabit,Totalcredit) Values (" & n & ",'2026-03-0" & n & "'," & p(2) & "," & p(2) & ")")
+            Sql("Insert Into GL (ID,Item,Days,Acccode,Accgroup,Acctype,Booksrc,Beginacc,Accpart,Dabit,Credit) Values (" & n & ",1001,'2026-03-0" & n & "','" & p(0) & "','" & p(0).Substring(0, 1) & "','D','GJ','T','" & p(1) & "'," & p(2) & ",0)," &
+                "(" & n & ",2001,'2026-03-0" & n & "','" & p(1) & "','" & p(1).Substring(0, 1) & "','C','GJ','T','" & p(0) & "',0," & p(2) & ")")
+        Next
+    End Sub
+
     ''' <summary>In an open seek dialog: searches the code and double-clicks the first hit.</summary>
     Public Sub PickInSeek(ByVal f As Frm_seekacccode, ByVal code As String)
         f.RadioButton2.Checked = True

@@ -7,13 +7,7 @@ Public Class StatementTests
         Seed.Accounts()
         Sql("Update Company Set Levelcalc=2, Datebegin='2026-01-01', Drawingacc='3102'")
         StartProgram()
-        Dim n As Integer = 0
-        For Each p As String() In {New String() {"1101", "3101", "10000"}, New String() {"1101", "4101", "5000"}, New String() {"5101", "1101", "2000"},
-                                   New String() {"1201", "1101", "3000"}, New String() {"5102", "1202", "500"}, New String() {"3102", "1101", "1000"}}
-            n += 1
-            Sql("Insert Into GL (ID,Item,Days,Acccode,Accgroup,Acctype,Booksrc,Beginacc,Accpart,Dabit,Credit) Values (" & n & ",1001,'2026-03-0" & n & "','" & p(0) & "','" & p(0).Substring(0, 1) & "','D','GJ','T','" & p(1) & "'," & p(2) & ",0)," &
-                "(" & n & ",2001,'2026-03-0" & n & "','" & p(1) & "','" & p(1).Substring(0, 1) & "','C','GJ','T','" & p(0) & "',0," & p(2) & ")")
-        Next
+        Seed.Postings()
     End Sub
 
     Private Shared Function Statement(ByVal kind As Integer, ByVal endDate As Date) As String
