@@ -16,7 +16,7 @@ database() {
             GRANT ALL PRIVILEGES ON *.* TO 'beldelia'@'localhost';"
   if ! mysql -e "USE beldelia" 2>/dev/null; then
     mysql -e "CREATE DATABASE beldelia CHARACTER SET utf8mb4 COLLATE utf8mb4_general_ci"
-    mysql beldelia < src/Database/schema.sql
+    mysql --default-character-set=utf8mb4 beldelia < src/Database/schema.sql
   fi
 }
 

@@ -57,7 +57,7 @@ Namespace Stimulsoft.Report
             Dim f As New Form With {.Text = If(design, "Designer - ", "Preview - ") & _Title,
                                    .Size = New Size(800, 600), .Tag = Me}
             Dim tabs As New TabControl With {.Dock = DockStyle.Fill}
-            Dim vars As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .Name = "Variables"}
+            Dim vars As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .Name = "Variables", .AllowUserToAddRows = False}
             vars.Columns.Add("Name", "Name")
             vars.Columns.Add("Value", "Value")
             For Each kv As KeyValuePair(Of String, Object) In mVariables
@@ -69,7 +69,7 @@ Namespace Stimulsoft.Report
             If _Data IsNot Nothing Then
                 For Each t As DataTable In _Data.Tables
                     page = New TabPage(t.TableName)
-                    page.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .DataSource = t, .Name = t.TableName})
+                    page.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .DataSource = t, .Name = t.TableName, .AllowUserToAddRows = False})
                     tabs.TabPages.Add(page)
                 Next
             End If
