@@ -47,6 +47,8 @@ Public Class CloseTests
                Dim tb As DataTable = LastReport().Data.Tables("GL")
                Assert.DoesNotContain(tb.Rows.Cast(Of DataRow), Function(r) r("Accgroup") > "3")
                Assert.Equal(10500D, CDec(tb.Select("Acccode='3101'")(0)("TotalCredit")))
+               PressKey(f, Keys.F6)
+               Assert.StartsWith("Designer", Application.OpenForms.Cast(Of Form).Last(Function(x) TypeOf x.Tag Is Stimulsoft.Report.StiReport).Text)
            End Sub)
         Assert.Equal({"จำนวนเงินด้านเดบิตและด้านเครดิตไม่เท่ากัน โปรดตรวจสอบ !", "ประมวลผลสำเร็จ"}, shares.ToArray())
         Assert.Equal(0D, CDec(Sql("Select Sum(Dabit)-Sum(Credit) From GL Where Acccode In ('4101','5101','5102','3102','3103') And ID<>-1")))
