@@ -133,7 +133,8 @@ Partial Public Class Frm_mapcode
         Me.TxtDescription2.Text = ""
 
         ' Items(0) must be the debit text and Items(1) the credit text, because ShowMapcode maps
-        ' stored "D" and "C" by these positions. Each call appends two more items.
+        ' stored "D" and "C" by these positions, so the list is emptied first.
+        Me.RpAcctype.Items.Clear()
         If myLanguage = "TH" Then
             Me.RpAcctype.Items.Add("D = เดบิต")
             Me.RpAcctype.Items.Add("C = เครดิต")

@@ -399,7 +399,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler g.CellMouseClick, AddressOf Grid_CellMouseClick
             AddHandler g.CellPainting, AddressOf Grid_CellPainting
             AddHandler g.CurrentCellDirtyStateChanged, AddressOf Grid_DirtyStateChanged
-            AddHandler g.CellFormatting, AddressOf Grid_CellFormatting
+            AddHandler g.CellContentClick, AddressOf Grid_CellContentClick
             AddHandler g.DataError, Sub(s, e) e.ThrowException = False
             AddHandler g.Click, Sub(s, e) If GridControl.MainView Is Me Then RaiseEvent Click(Me, e)
             AddHandler g.DoubleClick, Sub(s, e) If GridControl.MainView Is Me Then RaiseEvent DoubleClick(Me, e)
@@ -607,13 +607,13 @@ Namespace DevExpress.XtraGrid.Views.Grid
             RaiseEvent CellValueChanged(Me, New CellValueChangedEventArgs(e.RowIndex, c, GetRowCellValue(e.RowIndex, c)))
         End Sub
 
-        ' A check box shows ticked for ValueChecked.
-        Private Sub Grid_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs)
+        ' A click on a check box turns the row's value and is taken at once, as the real grid does.
+        Private Sub Grid_CellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
             Dim c As GridColumn = ColumnOf(e.ColumnIndex)
             Dim chk As RepositoryItemCheckEdit = If(c Is Nothing, Nothing, TryCast(c.ColumnEdit, RepositoryItemCheckEdit))
-            If chk Is Nothing Then Return
-            e.Value = Object.Equals(e.Value, chk.ValueChecked)
-            e.FormattingApplied = True
+            If chk Is Nothing OrElse e.RowIndex < 0 OrElse Not Grid.IsCurrentCellInEditMode Then Return
+            CType(Grid.CurrentCell, IDataGridViewEditingCell).EditingCellFormattedValue = Not Object.Equals(GetRowCellValue(e.RowIndex, c), chk.ValueChecked)
+            Grid.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End Sub
 
         Private Sub Grid_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs)
@@ -629,7 +629,16 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Private Const ButtonWidth As Integer = 18
 
         Private Sub Grid_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs)
-            If e.RowIndex < 0 OrElse Not IsButtonEdit(ColumnOf(e.ColumnIndex)) Then Return
+            Dim c As GridColumn = ColumnOf(e.ColumnIndex)
+            Dim chk As RepositoryItemCheckEdit = If(c Is Nothing, Nothing, TryCast(c.ColumnEdit, RepositoryItemCheckEdit))
+            If e.RowIndex >= 0 AndAlso chk IsNot Nothing Then
+                ' A check box shows ticked for ValueChecked (Mono's cell draws a tick for True alone).
+                e.Paint(e.CellBounds, DataGridViewPaintParts.All And Not DataGridViewPaintParts.ContentForeground)
+                Dim box As New Point(e.CellBounds.X + (e.CellBounds.Width - 13) \ 2, e.CellBounds.Y + (e.CellBounds.Height - 13) \ 2)
+                CheckBoxRenderer.DrawCheckBox(e.Graphics, box, If(Object.Equals(e.Value, chk.ValueChecked), VisualStyles.CheckBoxState.CheckedNormal, VisualStyles.CheckBoxState.UncheckedNormal))
+                e.Handled = True
+            End If
+            If e.RowIndex < 0 OrElse Not IsButtonEdit(c) Then Return
             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
             Dim r As New Rectangle(e.CellBounds.Right - ButtonWidth - 1, e.CellBounds.Top + 1, ButtonWidth, e.CellBounds.Height - 3)
             ButtonRenderer.DrawButton(e.Graphics, r, "...", Grid.Font, False, VisualStyles.PushButtonState.Normal)

@@ -77,6 +77,44 @@ Public Class GjtempTests
     End Sub
 
     <Fact>
+    Public Sub ATickedBoxIsDrawnTickedWhenAnotherCellIsCurrent()
+        Ui(Sub()
+               Dim f As Frm_gjtemp = Open()
+               f.ComboPostdata.SelectedIndex = 2
+               TickCell(f.GridControl, 0, "Postdata")
+               ClickCell(f.GridControl, 1, "Description1")
+               Dim g As DataGridView = Cells(f.GridControl)
+               Dim col As Integer = g.Columns("Postdata").Index
+               Dim ticked As Rectangle = g.GetCellDisplayRectangle(col, 0, False), unticked As Rectangle = g.GetCellDisplayRectangle(col, 1, False)
+               Using shot As New Bitmap(g.Width, g.Height)
+                   g.DrawToBitmap(shot, New Rectangle(0, 0, g.Width, g.Height))
+                   ' The tick is the dark strokes inside the box.
+                   Dim dark = Function(r As Rectangle) Enumerable.Range(0, r.Width * r.Height).Count(Function(i) shot.GetPixel(r.X + i Mod r.Width, r.Y + i \ r.Width).GetBrightness() < 0.3)
+                   Assert.True(dark(ticked) > dark(unticked), "the ticked box is drawn as the unticked one")
+               End Using
+               ' Closed while its database stands: after DrawToBitmap, the next FreshStart would meet a query of it on the dropped database.
+               f.Close()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClicksOnTheBoxesAreTakenAtOnceSoF2TransfersBoth()
+        Ui(Sub()
+               Dim f As Frm_gjtemp = Open()
+               f.ComboPostdata.SelectedIndex = 2
+               ClickCell(f.GridControl, 0, "Postdata")
+               ClickCell(f.GridControl, 0, "Postdata")
+               Assert.Equal("N", f.GridView.GetRowCellValue(0, f.Postdata))
+               ClickCell(f.GridControl, 0, "Postdata")
+               ClickCell(f.GridControl, 1, "Postdata")
+               Answer(DialogResult.Yes)
+               PressKey(f, Keys.F2)
+               Assert.Equal("การโอนข้อมูลเสร็จสมบูรณ์", LastMessage())
+           End Sub)
+        Assert.Equal("1,3", Sql("Select Group_Concat(ID Order By ID) From GJtemphead Where Postdata='Y' And ID<>2"))
+    End Sub
+
+    <Fact>
     Public Sub CorrectAVoucherInTheEditorThenDeleteAnother()
         Ui(Sub()
                Dim f As Frm_gjtemp = Open()

@@ -59,6 +59,16 @@ Public Class MapcodeTests
     End Sub
 
     <Fact>
+    Public Sub ClearingKeepsJustTheDebitAndCreditSides()
+        Ui(Sub()
+               Dim f As Frm_mapcode = Open()
+               PressKey(f, Keys.F4)
+               PressKey(f, Keys.F4)
+               Assert.Equal(New Object() {"D = เดบิต", "C = เครดิต"}, f.RpAcctype.Items.ToArray())
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LoadByLeavingTheCodeBoxEditRemoveALineDeleteAndClear()
         Sql("Insert Into Mapcodehead Values ('PAY','จ่ายเงินเดือน','','N')")
         Sql("Insert Into Mapcodedetail Values ('PAY','5101','เงินเดือน','5','5000','ค่าใช้จ่าย','D'),('PAY','5102','ค่าเช่า','5','5000','ค่าใช้จ่าย','D'),('PAY','1101','เงินสด','1','1000','สินทรัพย์','C')")
