@@ -203,7 +203,7 @@ Partial Public Class Frm_closeacc
             If myDay < 2500 Then
                 myDay = myDay + 543
             End If
-            myDaybegin = DateAdd(DateInterval.Month, 0, CDate(Format("dd/MM/yyyy", "01/" & CInt(ComboMonth.Text) & "/" & myDay)))
+            myDaybegin = DateAdd(DateInterval.Month, 0, CDate("01/" & CInt(ComboMonth.Text) & "/" & myDay))
             ' The first day of the next month minus one day gives the month's last day, so March
             ' ends on 31 March and February on 28 or 29 February.
             mDayend = myDaybegin.AddMonths(+1)
