@@ -217,7 +217,10 @@ Public Class Frm_company
                 mCanopen = mySqldr.Item("Canopen").ToString.ToUpper        'N,E,Y
                 mCanadd = mySqldr.Item("Canadd").ToString.ToUpper          'N,Y
                 If mCanadd = "N" Then ToolStripSave.Enabled = False
-                If mCanopen = "N" Then myConn.Close()
+                If mCanopen = "N" Then
+                    myConn.Close()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+                End If
             End If
             myConn.Close()
         Catch ex As Exception
