@@ -133,7 +133,10 @@ Public Class Frm_depreciation
                 If mCandelete = "N" Then Me.ToolStripDel.Enabled = False
                 If mCanprint = "N" Then Me.ToolStripPrint.Enabled = False
                 If mCandesign = "N" Then Me.ToolStripDesign.Enabled = False
-                If mCanopen = "N" Then myConn.Close()
+                If mCanopen = "N" Then
+                    myConn.Close()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+                End If
             End If
             myConn.Close()
         Catch ex As Exception
