@@ -132,6 +132,8 @@ Public Class Frm_equityclose
     Private Sub SaveData()
         ' Saving is refused until the two totals are equal; nothing in the shared data is touched
         ' before this check.
+        GridView.PostEditor()
+        GridView.UpdateCurrentRow()
         If TxtTotaldabit.Value <> TxtTotalcredit.Value Then
             MessageBox.Show(mWarningMsg1, "Message", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -231,7 +233,7 @@ Public Class Frm_equityclose
                 e.RepositoryItem = RpView
                 e.Column.OptionsColumn.AllowFocus = False
             End If
-        Else
+        ElseIf e.Column.Name = "Dabit" Or e.Column.Name = "Credit" Then
             e.Column.OptionsColumn.AllowFocus = True
         End If
     End Sub

@@ -536,6 +536,16 @@ Namespace DevExpress.XtraGrid.Views.Grid
             FocusedRowHandle = mFocused
         End Sub
 
+        ''' <summary>Takes the value in the open cell editor into the row.</summary>
+        Public Sub PostEditor()
+            If Grid IsNot Nothing Then Grid.EndEdit()
+        End Sub
+
+        ''' <summary>Ends the focused row's edit, so its values stand in the data table.</summary>
+        Public Sub UpdateCurrentRow()
+            If mFocused >= 0 AndAlso mFocused < RowCount Then mRows(mFocused).EndEdit()
+        End Sub
+
         Public Sub UpdateTotalSummary()
             If GridControl IsNot Nothing Then GridControl.Invalidate(True)
         End Sub

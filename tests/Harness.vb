@@ -205,13 +205,13 @@ Public Module Gestures
     End Function
 
     ''' <summary>The user goes to the cell and types the text into it.</summary>
-    Public Sub TypeInCell(ByVal grid As DevExpress.XtraGrid.GridControl, ByVal row As Integer, ByVal field As String, ByVal text As String)
+    Public Sub TypeInCell(ByVal grid As DevExpress.XtraGrid.GridControl, ByVal row As Integer, ByVal field As String, ByVal text As String, Optional ByVal leave As Boolean = True)
         Dim g As DataGridView = Cells(grid)
         g.CurrentCell = g.Rows(row).Cells(ColumnIndex(g, field))
         Assert.True(g.BeginEdit(True), "the cell " & field & " takes no typing")
         g.EditingControl.Text = text
         g.NotifyCurrentCellDirty(True)
-        g.EndEdit()
+        If leave Then g.EndEdit()
     End Sub
 
     ''' <summary>The user picks an item of the cell's list.</summary>
