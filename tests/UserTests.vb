@@ -82,6 +82,16 @@ Public Class UserTests
     End Sub
 
     <Fact>
+    Public Sub OpenRightNClosesTheFormAsItOpens()
+        Sql("Insert Into Permission Values ('ADMIN','Frm_gj','N','Y','Y','Y','Y','Y')")
+        Ui(Sub()
+               MainWindow().BtnGj.PerformClick()
+               Application.DoEvents()
+               Assert.Empty(Application.OpenForms.OfType(Of Frm_gj)())
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub VouchersRecordTheUserAndReportsPrintTheUsersName()
         Ui(Sub()
                Dim f As Frm_gj = OpenFromMain(Of Frm_gj)(MainWindow().BtnGj)
