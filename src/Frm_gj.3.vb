@@ -176,10 +176,15 @@ Partial Public Class Frm_gj
 
     Private Sub BtnAddItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddItem.Click
         mChkLoop = False
+        Dim mMaxItem As Integer = 0
+        For r As Integer = 0 To GridView.RowCount - 1
+            Dim v As Object = GridView.GetRowCellValue(r, "Item")
+            If v IsNot Nothing AndAlso Not IsDBNull(v) AndAlso CInt(v) > mMaxItem Then mMaxItem = CInt(v)
+        Next
         GridView.AddNewRow()
         GridView.SetFocusedRowCellValue(GridView.Columns("ID"), TxtID.Text)
-        ' The Item number comes from the current row count, so existing lines keep their numbers.
-        GridView.SetFocusedRowCellValue(GridView.Columns("Item"), GridView.RowCount + 1)
+        ' The Item number is one above both the highest existing Item and the row count, so existing lines keep their numbers.
+        GridView.SetFocusedRowCellValue(GridView.Columns("Item"), Math.Max(mMaxItem, GridView.RowCount) + 1)
         GridView.SetFocusedRowCellValue(GridView.Columns("Acccode"), "")
         GridView.SetFocusedRowCellValue(GridView.Columns("Accdes"), "")
         GridView.SetFocusedRowCellValue(GridView.Columns("Accgroup"), "")
