@@ -199,9 +199,9 @@ Partial Public Class Frm_gj
                     For N1 As Int32 = 0 To GridViewGL.RowCount - 1
                         If GridView.GetFocusedRowCellValue("Acccode") = GridViewGL.GetFocusedRowCellValue("Acccode") Then
                             If GridView.GetFocusedRowCellValue("Dabit") > 0 Then
-                                GridViewGL.SetFocusedRowCellValue(GridView.Columns("Item"), GridView.GetFocusedRowCellValue("Item"))
+                                GridViewGL.SetFocusedRowCellValue(GridViewGL.Columns("Item"), GridView.GetFocusedRowCellValue("Item"))
                             ElseIf GridView.GetFocusedRowCellValue("Credit") > 0 Then
-                                GridViewGL.SetFocusedRowCellValue(GridView.Columns("Item"), GridView.GetFocusedRowCellValue("Item"))
+                                GridViewGL.SetFocusedRowCellValue(GridViewGL.Columns("Item"), GridView.GetFocusedRowCellValue("Item"))
                             End If
                         End If
                         GridViewGL.MoveNext()
