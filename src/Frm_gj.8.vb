@@ -224,6 +224,7 @@ Partial Public Class Frm_gj
                         MessageBox.Show(mDupaccMsg, "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Me.GridView.FocusedRowHandle = myCtrlRow
                         mySqldr.Close()
+                        myConn.Close()
                         Return
                     Else
                         Me.GridView.MoveNext()
@@ -245,6 +246,7 @@ Partial Public Class Frm_gj
                 If myDupcodeCount > 1 Then
                     MessageBox.Show(mDupaccMsg, "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     mySqldr.Close()
+                    myConn.Close()
                     Me.GridView.FocusedRowHandle = myCtrlRow
                     Me.GridView.SetFocusedRowCellValue(Me.GridView.Columns("Acccode"), "")
                     Me.GridView.SetFocusedRowCellValue(Me.GridView.Columns("Accdes"), "")
