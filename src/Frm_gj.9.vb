@@ -412,6 +412,7 @@ Partial Public Class Frm_gj
             ' Any failure ends the copy with a warning. Rows already added to GridViewGL before
             ' the failure stay there, and the entry grid's focus is not restored.
             MessageBox.Show(mErrorMsg & ex.Message, "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            myConn.Close()
         Finally
             mChkLoop = True
         End Try
