@@ -265,6 +265,7 @@ Partial Public Class Frm_gjedit
                             MessageBoxIcon.Exclamation)
             myConn.Close()
         Finally
+            myConn.Close()
             mChkLoop = True
         End Try
     End Sub
