@@ -7,19 +7,6 @@ Imports System.Data
 Partial Public Class Frm_mapcode
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Doubles single quotes so the value stays inside a quoted SQL literal. Nothing and DBNull
-    ''' become an empty string.
-    ''' </summary>
-    Private Function QuoteSql(ByVal value As Object) As String
-        Dim s As String = If(value Is Nothing OrElse IsDBNull(value), "", CStr(value))
-        s = s.Replace("'", "''")
-        ' MySQL treats backslash as an escape character in string literals, so it is doubled only
-        ' for that database type.
-        If myDatabasetype = 2 Then s = s.Replace("\", "\\")
-        Return s
-    End Function
-
     Private Sub EditData()
         If mCanedit = "N" Then Exit Sub
 

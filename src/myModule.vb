@@ -163,6 +163,19 @@ Public Module myModule
         Return mDate.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture)
     End Function
 
+    ''' <summary>
+    ''' Doubles single quotes so the value stays inside a quoted SQL literal. Nothing and DBNull
+    ''' become an empty string.
+    ''' </summary>
+    Public Function QuoteSql(ByVal value As Object) As String
+        Dim s As String = If(value Is Nothing OrElse IsDBNull(value), "", CStr(value))
+        s = s.Replace("'", "''")
+        ' MySQL treats backslash as an escape character in string literals, so it is doubled only
+        ' for that database type.
+        If myDatabasetype = 2 Then s = s.Replace("\", "\\")
+        Return s
+    End Function
+
     ''' <summary>A complete date literal for the current database type.</summary>
     Public Function SeekDate(ByVal mDate As Date) As String
         If myDatabasetype = 0 Then Return "#" & mDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#"

@@ -77,6 +77,24 @@ Public Class GjtempTests
     End Sub
 
     <Fact>
+    Public Sub QuotesInTextsTransferAndEachCreditKeepsItsOwnItem()
+        Sql("Update GJtemphead Set Description1='ค่าเช่า ''มี.ค.''',Sourcedoc='INV''7',Totaldabit=400,Totalcredit=400 Where ID=3")
+        Sql("Update GJtempdetail Set Dabit=400 Where ID=3 And Item=1001")
+        Sql("Insert Into GJtempdetail (ID,Item,Acccode,Accdes,Accgroup,Accmaincode,Acctype,Dabit,Credit) Values (3,2002,'2101','เจ้าหนี้ O''Neil','2','2000','C',0,100)")
+        Ui(Sub()
+               Dim f As Frm_gjtemp = Open()
+               f.ComboPostdata.SelectedIndex = 2
+               TickCell(f.GridControl, 0, "Postdata")
+               Answer(DialogResult.Yes)
+               PressKey(f, Keys.F2)
+               Assert.Equal("การโอนข้อมูลเสร็จสมบูรณ์", LastMessage())
+           End Sub)
+        Assert.Equal("ค่าเช่า 'มี.ค.'", Sql("Select Description1 From GJhead"))
+        Assert.Equal("2001", CStr(Sql("Select Item From GL Where Acccode='1101' And Credit>0")))
+        Assert.Equal("2002", CStr(Sql("Select Item From GL Where Acccode='2101' And Credit>0")))
+    End Sub
+
+    <Fact>
     Public Sub ATickedBoxIsDrawnTickedWhenAnotherCellIsCurrent()
         Ui(Sub()
                Dim f As Frm_gjtemp = Open()
