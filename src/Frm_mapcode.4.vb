@@ -131,7 +131,9 @@ Partial Public Class Frm_mapcode
         For intRow = 0 To GridView.RowCount - 1
             ' Only the first character of Acctype is compared. Rows that start with neither D nor
             ' C count as neither debit nor credit.
-            If Mid(GridView.GetFocusedRowCellValue("Acctype"), 1, 1) = "D" Then
+            ' Rows with a blank Acccode are not inserted, so they are not counted either.
+            If Trim(GridView.GetFocusedRowCellValue("Acccode")).Length = 0 Then
+            ElseIf Mid(GridView.GetFocusedRowCellValue("Acctype"), 1, 1) = "D" Then
                 myrowaccdebit = myrowaccdebit + 1
             ElseIf Mid(GridView.GetFocusedRowCellValue("Acctype"), 1, 1) = "C" Then
                 myrowacccredit = myrowacccredit + 1
