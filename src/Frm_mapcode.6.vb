@@ -42,6 +42,7 @@ Partial Public Class Frm_mapcode
                 If GridView.GetFocusedRowCellValue("Acccode") = SeekCode Then
                     MessageBox.Show(mWarningMsg2, "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     GridView.FocusedRowHandle = CurrentRow
+                    myConn.Close()
                     mySqldr.Close()
                     Exit Sub
                 End If
