@@ -37,10 +37,10 @@ Partial Public Class Frm_mapcode
         For S = 0 To GridView.RowCount - 1
             ' Only the first letter of Acctype counts. Rows that start with neither D nor C are
             ' counted on neither side.
-            If Mid(GridView.GetFocusedRowCellValue("Acctype"), 1, 1) = "D" Then
+            If Mid(GridView.GetFocusedRowCellValue("Acctype"), 1, 1) = "D" AndAlso Trim(GridView.GetFocusedRowCellValue("Acccode")).Length > 0 Then
                 Cntd = Cntd + 1
             Else
-                If Mid(GridView.GetFocusedRowCellValue("Acctype"), 1, 1) = "C" Then
+                If Mid(GridView.GetFocusedRowCellValue("Acctype"), 1, 1) = "C" AndAlso Trim(GridView.GetFocusedRowCellValue("Acccode")).Length > 0 Then
                     Cntc = Cntc + 1
                 End If
             End If
