@@ -158,6 +158,7 @@ Public Class Frm_mapdrawing
                 If mCandesign = "N" Then ToolStripDesign.Enabled = False
                 If mCanopen = "N" Then
                     myConn.Close()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
                 End If
             End If
 
@@ -814,6 +815,8 @@ Public Class Frm_mapdrawing
                 ' When no mapping is found, the fields are filled from the chart of accounts
                 ' instead. ShowAcccode has no branch for ChkType "ID", so an ID lookup that misses
                 ' leaves the form unchanged.
+                mySqldr.Close()
+                myConn.Close()
                 Call ShowAcccode(SeekCode, ChkType)
             End If
 
