@@ -272,7 +272,7 @@ Partial Public Class Frm_repglmoney
                             drTRemain("dAccgroup") = dsremark.Tables("GLdabit").Rows(intLoopcredit)("Accgroup")
                             drTRemain("Dabit") = dsremark.Tables("GLdabit").Rows(intLoopcredit)("Dabit")
                         Else
-                            drTRemain("dAcccode") = "6"
+                            drTRemain("dAcccode") = ""
                             drTRemain("dAccdes") = ""
                             drTRemain("dAccgroup") = ""
                             drTRemain("Dabit") = 0
@@ -1381,7 +1381,7 @@ Partial Public Class Frm_repglmoney
                     mTotalamountBegin2 = 0
                 Next intReportItem
                 decProfitLoss = "YES"
-                If mTotalamountBegin1sub <> 0 And mTotalamountBegin3sub <> 0 Then
+                If mTotalamountBegin1sub <> 0 Or mTotalamountBegin3sub <> 0 Then
                     If mTotalamountBegin1sub > mTotalamountBegin3sub Then
                         drTRemain = dsrep2.Tables("GLAcccode").NewRow()
                         drTRemain("Acccode") = "9999"
