@@ -178,11 +178,12 @@ Public Class Frm_seekmapdrawing
         If e.Control And e.KeyCode = Keys.L Then
             If myVersion = "NS" Then
                 ' The same shared slot carries the form name to Frm_language, so it holds that
-                ' name until a row is double-clicked.
+                ' name while the dialog is open and is emptied again when it closes.
                 myFormParameterStrA = Me.Name
                 Dim childForm As New Frm_language
                 childForm.Location = New Point(129, 101)
                 childForm.ShowDialog()
+                myFormParameterStrA = ""
             End If
         End If
     End Sub
