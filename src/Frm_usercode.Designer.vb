@@ -54,7 +54,8 @@ Partial Class Frm_usercode
         Me.LbUsertitle = New System.Windows.Forms.Label
         Me.TxtUsercode = New System.Windows.Forms.TextBox
         Me.TxtUsertitle = New System.Windows.Forms.TextBox
-        Me.ToolTip = New System.Windows.Forms.ToolTip
+        Me.components = New System.ComponentModel.Container
+        Me.ToolTip = New System.Windows.Forms.ToolTip(Me.components)
         Me.OpenFileDialog = New System.Windows.Forms.OpenFileDialog
         Me.BtnSeek = New System.Windows.Forms.Button
         Me.LbUsertel = New System.Windows.Forms.Label
@@ -65,7 +66,7 @@ Partial Class Frm_usercode
         Me.LbUserwebsite = New System.Windows.Forms.Label
         Me.BtnRemovePicture = New System.Windows.Forms.Button
         Me.BtnAddPicture = New System.Windows.Forms.Button
-        Me.ImageList = New System.Windows.Forms.ImageList
+        Me.ImageList = New System.Windows.Forms.ImageList(Me.components)
         Me.TabControl = New System.Windows.Forms.TabControl
         Me.TabPage1 = New System.Windows.Forms.TabPage
         Me.BtnWebcam = New System.Windows.Forms.Button
