@@ -250,7 +250,9 @@ Public Class Frm_usercode
     Private Shared Function ConvertToImage(ByVal imageObj As Object) As Image
         Dim myByte As Byte() = CType(imageObj, Byte())
         Using ms As New MemoryStream(myByte)
-            Return Image.FromStream(ms)
+            Using img As Image = Image.FromStream(ms)
+                Return New Bitmap(img)
+            End Using
         End Using
     End Function
 
@@ -335,6 +337,7 @@ Public Class Frm_usercode
                 End If
                 mySqldr.Close()
             End If
+            myConn.Close()
         Catch ex As Exception
             MessageBox.Show(mErrorMsg & ex.Message, "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             myConn.Close()
@@ -1023,9 +1026,12 @@ Public Class Frm_usercode
     Private Sub BtnAddPicture_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddPicture.Click
         OpenFileDialog.Filter = "Jpg files (*.jpg)|*.jpg|Bitmap files(*.bmp)|*.bmp|Gif files(*.gif)|*.gif|All files (*.*)|*.*"
         OpenFileDialog.FilterIndex = 1
-        OpenFileDialog.ShowDialog()
+        If OpenFileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         mPathfile = OpenFileDialog.FileName
-        If mPathfile.Length > 0 Then Picture.Image = Image.FromFile(mPathfile)
+        If mPathfile.Length > 0 Then
+            Call ClearPicture()
+            Picture.Image = Image.FromFile(mPathfile)
+        End If
     End Sub
 
     Private Sub BtnRemovePicture_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRemovePicture.Click

@@ -35,7 +35,7 @@ Public Class UserTests
                f.TxtUsername.Text = "มานี มีนา"
                f.TxtPasswords.Text = "secret"
                f.OpenFileDialog.FileName = picture
-               OnDialogNamed("DialogForm", Sub(d) d.Close())
+               OnDialogNamed("DialogForm", Sub(d) CType(d.AcceptButton, Button).PerformClick())
                f.BtnAddPicture.PerformClick()
                Assert.NotNull(f.Picture.Image)
                Answer(DialogResult.Yes)
