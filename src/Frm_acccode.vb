@@ -143,6 +143,7 @@ Public Class Frm_acccode
                 If mCandesign = "N" Then ToolStripDesign.Enabled = False
                 If mCanopen = "N" Then
                     myConn.Close()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
                 End If
             End If
             myConn.Close()

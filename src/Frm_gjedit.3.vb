@@ -77,7 +77,10 @@ Partial Public Class Frm_gjedit
                 End If
 
 
-                If mCanopen = "N" Then myConn.Close()
+                If mCanopen = "N" Then
+                    myConn.Close()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+                End If
             End If
 
             myConn.Close()

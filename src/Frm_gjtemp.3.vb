@@ -202,6 +202,7 @@ Partial Public Class Frm_gjtemp
 
                 If mCanopen = "N" Then
                     myConn.Close()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
                 End If
 
             End If
