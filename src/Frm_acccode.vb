@@ -183,6 +183,7 @@ Public Class Frm_acccode
                     f = New Frm_language
                     f.Location = New Point(129, 101)
                     f.ShowDialog()
+                    f.Dispose()
                 End If
             End If
         End If

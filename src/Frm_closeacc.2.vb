@@ -250,6 +250,7 @@ Partial Public Class Frm_closeacc
                     Dim FrmLang As New Frm_language
                     FrmLang.Location = New Point(129, 101)
                     FrmLang.ShowDialog()
+                    FrmLang.Dispose()
                 End If
             End If
         End If

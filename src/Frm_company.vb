@@ -54,6 +54,7 @@ Public Class Frm_company
             Dim mFrm_language As New Frm_language
             mFrm_language.Location = New Point(129, 101)
             mFrm_language.ShowDialog()
+            mFrm_language.Dispose()
         End If
     End Sub
 

@@ -176,6 +176,7 @@ Public Class Frm_depreciation
                 Dim Frm As New Frm_language
                 Frm.Location = New Point(129, 101)
                 Frm.ShowDialog()
+                Frm.Dispose()
             End If
         End If
     End Sub

@@ -36,6 +36,7 @@ Public Class Frm_equityclose
                 Dim myForm As New Frm_language
                 myForm.Location = New Point(129, 101)
                 myForm.ShowDialog()
+                myForm.Dispose()
             End If
         End If
     End Sub

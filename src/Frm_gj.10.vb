@@ -38,6 +38,7 @@ Partial Public Class Frm_gj
                 Dim myFrmLanguage As New Frm_language
                 myFrmLanguage.Location = New System.Drawing.Point(129, 101)
                 myFrmLanguage.ShowDialog()
+                myFrmLanguage.Dispose()
             End If
         End If
     End Sub

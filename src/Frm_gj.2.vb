@@ -188,6 +188,7 @@ Partial Public Class Frm_gj
                 With frm
                     .Location = New Point(129, 101)
                     .ShowDialog()
+                    .Dispose()
                 End With
             End If
         End If

@@ -121,10 +121,13 @@ Partial Public Class Frm_gjedit
             ' Ctrl+L opens the language form and passes it this form's name. It does nothing when
             ' myVersion is "SS".
             If myVersion <> "SS" Then
+                Dim oldParameterStrA As String = myFormParameterStrA
                 myFormParameterStrA = Me.Name
                 Dim objfrmchange As New Frm_language
                 objfrmchange.Location = New Point(129, 101)
                 objfrmchange.ShowDialog()
+                objfrmchange.Dispose()
+                myFormParameterStrA = oldParameterStrA
             End If
         End If
 

@@ -253,6 +253,7 @@ Partial Public Class Frm_gjtemp
                 Dim dlg As New Frm_language
                 dlg.Location = New Point(129, 101)
                 dlg.ShowDialog()
+                dlg.Dispose()
             End If
 
         End If

@@ -322,6 +322,7 @@ Partial Public Class Frm_gjtemp
                 Dim FrmLanguage As New Frm_language
                 FrmLanguage.Location = New System.Drawing.Point(129, 101)
                 FrmLanguage.ShowDialog()
+                FrmLanguage.Dispose()
             End If
         End If
     End Sub
@@ -359,6 +360,7 @@ Partial Public Class Frm_gjtemp
                 Dim FrmLanguage As New Frm_language
                 FrmLanguage.Location = New System.Drawing.Point(129, 101)
                 FrmLanguage.ShowDialog()
+                FrmLanguage.Dispose()
             End If
         End If
     End Sub

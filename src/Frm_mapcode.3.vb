@@ -113,6 +113,7 @@ Partial Public Class Frm_mapcode
                 Dim TmpFrm = New Frm_language
                 TmpFrm.Location = New Point(129, 101)
                 TmpFrm.ShowDialog()
+                TmpFrm.Dispose()
             End If
         End If
     End Sub

@@ -58,6 +58,7 @@ Partial Public Class Frm_mapcode
                 Dim objfrmLanguage As Frm_language = New Frm_language
                 objfrmLanguage.Location = New Point(129, 101)
                 objfrmLanguage.ShowDialog()
+                objfrmLanguage.Dispose()
             End If
         End If
     End Sub

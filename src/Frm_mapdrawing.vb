@@ -202,6 +202,7 @@ Public Class Frm_mapdrawing
                 Dim fo As New Frm_language
                 fo.Location = New System.Drawing.Point(129, 101)
                 fo.ShowDialog()
+                fo.Dispose()
             End If
         End If
     End Sub

@@ -50,6 +50,7 @@ Public Class Frm_moneygj
             Dim f As New Frm_language
             f.Location = New Point(129, 101)
             f.ShowDialog()
+            f.Dispose()
         End If
     End Sub
     Private Sub Frm_moneygj_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress

@@ -176,6 +176,7 @@ Partial Public Class Frm_repglmoney
             Dim FormLanguage As New Frm_language
             FormLanguage.Location = New System.Drawing.Point(129, 101)
             FormLanguage.ShowDialog()
+            FormLanguage.Dispose()
         End If
     End Sub
     Private Sub Frm_repglmoney_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress

@@ -173,6 +173,8 @@ Public Class Frm_seekacccode
                 Dim childForm As New Frm_language
                 childForm.Location = New Point(129, 101)
                 childForm.ShowDialog()
+                childForm.Dispose()
+                myFormParameterStrA = ""
             End If
         End If
     End Sub

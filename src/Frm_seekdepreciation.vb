@@ -178,6 +178,7 @@ Public Class Frm_seekdepreciation
             Dim myLanguageDlg As New Frm_language
             myLanguageDlg.Location = New Point(129, 101)
             myLanguageDlg.ShowDialog()
+            myLanguageDlg.Dispose()
             myFormParameterStrA = ""
         End If
 

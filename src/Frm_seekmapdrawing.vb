@@ -183,6 +183,7 @@ Public Class Frm_seekmapdrawing
                 Dim childForm As New Frm_language
                 childForm.Location = New Point(129, 101)
                 childForm.ShowDialog()
+                childForm.Dispose()
                 myFormParameterStrA = ""
             End If
         End If

@@ -236,6 +236,7 @@ Public Class Frm_usercode
                 Dim ShowFrmlanguage As Frm_language = New Frm_language
                 ShowFrmlanguage.Location = New Point(129, 101)
                 ShowFrmlanguage.ShowDialog()
+                ShowFrmlanguage.Dispose()
             End If
         End If
     End Sub
