@@ -192,9 +192,6 @@ Public Class Frm_company
 
         Dim mSQl As String = ""
         Dim mStr_Form As String = Me.Name
-        Dim mOleDbDataReader As OleDbDataReader
-        Dim mSqlDataReader As SqlDataReader
-        Dim mMySqlDataReader As MySqlDataReader
 
         Try
             With myConn
@@ -244,9 +241,6 @@ Public Class Frm_company
         End Select
 
         Dim mSQl As String = ""
-        Dim mOleDbDataReader As OleDbDataReader
-        Dim mSqlDataReader As SqlDataReader
-        Dim mMySqlDataReader As MySqlDataReader
 
         Try
             With myConn
@@ -310,12 +304,6 @@ Public Class Frm_company
         Me.Close()
     End Sub
     Private Sub AddData()
-        Dim mOleDbDataReader As OleDbDataReader
-        Dim mOleDbTransaction As OleDbTransaction
-        Dim mSqlDataReader As SqlDataReader
-        Dim mSqlTransaction As SqlTransaction
-        Dim mMySqlDataReader As MySqlDataReader
-        Dim mMySqlTransaction As MySqlTransaction
         Dim mSQl As String
 
         ' The right is checked again so that a call reaching AddData other than through SaveData
@@ -437,9 +425,6 @@ Public Class Frm_company
         End Select
 
         Dim mSQl As String = ""
-        Dim mOleDbDataReader As OleDbDataReader
-        Dim mSqlDataReader As SqlDataReader
-        Dim mMySqlDataReader As MySqlDataReader
 
         Try
             With myConn

@@ -26,9 +26,6 @@ Partial Public Class Frm_gj
     Private Sub ShowGJ(ByVal SeekDoc As String)
         Dim myDs As DataSet
         Dim myStrSQL As String
-        Dim myOleDbDataReader As OleDb.OleDbDataReader
-        Dim mySqlDataReader As SqlClient.SqlDataReader
-        Dim myMySqlDataReadeer As MySqlDataReader
 
         If SeekDoc.Length = 0 Then
             Exit Sub

@@ -27,7 +27,7 @@ Partial Public Class Frm_gjedit
         End If
 
         Dim Sqlstr As String = ""
-        Dim i, j, mTotalrow As Integer
+        Dim i As Integer
         Dim Mdabit_acctype, Mcredit_acctype As Integer
 
         If Trim(TxtID.Text).Length = 0 Then

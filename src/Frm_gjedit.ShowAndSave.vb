@@ -19,10 +19,6 @@ Partial Public Class Frm_gjedit
     Public Sub ShowGJ(ByVal SeekDoc As String)
         Dim da1 As DataSet
         Dim xSql As String
-        Dim myDtr As OleDbDataReader
-        Dim myDtr2 As SqlDataReader
-        Dim myDtr3 As MySqlDataReader
-        Dim i As Integer
 
         If SeekDoc.Length = 0 Then
             Exit Sub

@@ -6,12 +6,6 @@ Partial Public Class Frm_gjtemp
     Inherits System.Windows.Forms.Form
 
     Private Sub AddData()
-        Dim mySqldr0 As OleDbDataReader
-        Dim myTr0 As OleDbTransaction
-        Dim mySqldr1 As SqlDataReader
-        Dim myTr1 As SqlTransaction
-        Dim mySqldr2 As MySqlDataReader
-        Dim myTr2 As MySqlTransaction
 
         Dim i, j, k, c As Integer
         Dim cTotal, dTotal As Decimal

@@ -95,7 +95,6 @@ Partial Public Class Frm_mapcode
     Private Sub AddData()
         Dim mSingleacc As String
         Dim mDataExist, intRow As Integer
-        Dim mTmpSum As Integer
         Dim mSQL As String
         Dim myrowaccdebit As Integer = 0
         Dim myrowacccredit As Integer = 0

@@ -8,14 +8,7 @@ Partial Public Class Frm_mapcode
 
     Private Sub DeleteData()
         Dim mySql As String
-        Dim mySqldr1 As OleDb.OleDbDataReader
-        Dim mySqlTr1 As OleDb.OleDbTransaction
-        Dim mySqldr2 As SqlClient.SqlDataReader
-        Dim mySqlTr2 As SqlClient.SqlTransaction
-        Dim mySqldr3 As MySql.Data.MySqlClient.MySqlDataReader
-        Dim mySqlTr3 As MySql.Data.MySqlClient.MySqlTransaction
         Dim ex As Exception
-        Dim I As Integer
         Dim mMapcodeParam As String
 
         '---------- check can delete or not
@@ -160,9 +153,6 @@ Partial Public Class Frm_mapcode
         Dim myFile As String
         Dim myRpt As Stimulsoft.Report.StiReport
         Dim mySql As String
-        Dim mySqlTr1 As OleDb.OleDbTransaction
-        Dim mySqlTr2 As SqlClient.SqlTransaction
-        Dim mySqlTr3 As MySql.Data.MySqlClient.MySqlTransaction
         Dim ex As Exception
         Dim mMapcodeParam As String
 
