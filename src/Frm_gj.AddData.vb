@@ -148,8 +148,8 @@ Partial Public Class Frm_gj
                 .ExecuteNonQuery()
             End With
 
-            Dim me1 As Integer = 0
-            Dim me2 As Integer = 0
+            Dim Msubdabit As Integer = 0
+            Dim Msubcredit As Integer = 0
 
             ' Sorting by account code first makes items numbered in account code order. The sort
             ' is removed again once the details are written.
@@ -167,28 +167,28 @@ Partial Public Class Frm_gj
                     ' plus a three-digit counter for debits, "2" for credits. For example, the 3rd
                     ' debit gives "1003", the 12th gives "1012" and the 100th gives "1100".
                     If GridView.GetFocusedRowCellValue("Dabit") > 0 Then
-                        me1 = me1 + 1
-                        If me1 < 10 Then
-                            mySQL = mySQL & "'100" & me1 & "',"
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "100" & me1)
-                        ElseIf me1 >= 10 And me1 < 100 Then
-                            mySQL = mySQL & "'10" & me1 & "',"
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "10" & me1)
+                        Msubdabit = Msubdabit + 1
+                        If Msubdabit < 10 Then
+                            mySQL = mySQL & "'100" & Msubdabit & "',"
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "100" & Msubdabit)
+                        ElseIf Msubdabit >= 10 And Msubdabit < 100 Then
+                            mySQL = mySQL & "'10" & Msubdabit & "',"
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "10" & Msubdabit)
                         Else
-                            mySQL = mySQL & "'1" & me1 & "',"
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "1" & me1)
+                            mySQL = mySQL & "'1" & Msubdabit & "',"
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "1" & Msubdabit)
                         End If
                     ElseIf GridView.GetFocusedRowCellValue("Credit") > 0 Then
-                        me2 = me2 + 1
-                        If me2 < 10 Then
-                            mySQL = mySQL & "'200" & me2 & "',"
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "200" & me2)
-                        ElseIf me2 >= 10 And me2 < 100 Then
-                            mySQL = mySQL & "'20" & me2 & "',"
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "20" & me2)
+                        Msubcredit = Msubcredit + 1
+                        If Msubcredit < 10 Then
+                            mySQL = mySQL & "'200" & Msubcredit & "',"
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "200" & Msubcredit)
+                        ElseIf Msubcredit >= 10 And Msubcredit < 100 Then
+                            mySQL = mySQL & "'20" & Msubcredit & "',"
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "20" & Msubcredit)
                         Else
-                            mySQL = mySQL & "'2" & me2 & "',"
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "2" & me2)
+                            mySQL = mySQL & "'2" & Msubcredit & "',"
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "2" & Msubcredit)
                         End If
                     End If
 

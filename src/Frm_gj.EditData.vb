@@ -140,8 +140,8 @@ Partial Public Class Frm_gj
                 .ExecuteNonQuery()
             End With
 
-            Dim mCount As Int32 = 0
-            Dim mCount1 As Int32 = 0
+            Dim Msubdabit As Int32 = 0
+            Dim Msubcredit As Int32 = 0
             ' Sorting by account code first makes item numbers follow account-code order. The sort
             ' is removed again after numbering.
             GridView.Columns("Acccode").SortOrder = ColumnSortOrder.Ascending
@@ -152,28 +152,28 @@ Partial Public Class Frm_gj
                     SQL = "Insert Into GJdetail(ID,Item,Acccode,Accdes,Accgroup,Accmaincode,Accmaindes,Acctype,Comments,Dabit,Credit)"
                     SQL += "Values (" & AddParam(TxtID.Text) & ","
                     If GridView.GetFocusedRowCellValue("Dabit") > 0 Then
-                        mCount = mCount + 1
-                        If mCount < 10 Then
-                            SQL += AddParam("100" & mCount) & ","
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "100" & mCount)
-                        ElseIf mCount >= 10 And mCount < 100 Then
-                            SQL += AddParam("10" & mCount) & ","
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "10" & mCount)
+                        Msubdabit = Msubdabit + 1
+                        If Msubdabit < 10 Then
+                            SQL += AddParam("100" & Msubdabit) & ","
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "100" & Msubdabit)
+                        ElseIf Msubdabit >= 10 And Msubdabit < 100 Then
+                            SQL += AddParam("10" & Msubdabit) & ","
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "10" & Msubdabit)
                         Else
-                            SQL += AddParam("1" & mCount) & ","
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "1" & mCount)
+                            SQL += AddParam("1" & Msubdabit) & ","
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "1" & Msubdabit)
                         End If
                     ElseIf GridView.GetFocusedRowCellValue("Credit") > 0 Then
-                        mCount1 = mCount1 + 1
-                        If mCount1 < 10 Then
-                            SQL += AddParam("200" & mCount1) & ","
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "200" & mCount1)
-                        ElseIf mCount1 >= 10 And mCount1 < 100 Then
-                            SQL += AddParam("20" & mCount1) & ","
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "20" & mCount1)
+                        Msubcredit = Msubcredit + 1
+                        If Msubcredit < 10 Then
+                            SQL += AddParam("200" & Msubcredit) & ","
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "200" & Msubcredit)
+                        ElseIf Msubcredit >= 10 And Msubcredit < 100 Then
+                            SQL += AddParam("20" & Msubcredit) & ","
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "20" & Msubcredit)
                         Else
-                            SQL += AddParam("2" & mCount1) & ","
-                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "2" & mCount1)
+                            SQL += AddParam("2" & Msubcredit) & ","
+                            GridView.SetFocusedRowCellValue(GridView.Columns("Item"), "2" & Msubcredit)
                         End If
                     End If
                     SQL &= AddParam(Convert.ToString(GridView.GetFocusedRowCellValue("Acccode"))) & ","
