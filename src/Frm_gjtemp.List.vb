@@ -245,6 +245,7 @@ Partial Public Class Frm_gjtemp
         ' myFormParameterStrA.
         myFormParameterStrA = GridView.GetRowCellValue(RowIndex, GridView.Columns("ID"))
         FrmBTransBalance.ShowDialog(Me)
+        FrmBTransBalance.Dispose()
         ShowGjtemp()
     End Sub
 
@@ -260,6 +261,7 @@ Partial Public Class Frm_gjtemp
         FrmBTransBalance.Location = New System.Drawing.Point(129, 101)
         myFormParameterStrA = GridView.GetRowCellValue(RowIndex, GridView.Columns("ID"))
         FrmBTransBalance.ShowDialog(Me)
+        FrmBTransBalance.Dispose()
 
         ShowGjtemp()
     End Sub
@@ -280,6 +282,7 @@ Partial Public Class Frm_gjtemp
         FrmBTransBalance.Location = New System.Drawing.Point(129, 101)
         myFormParameterStrA = GridView.GetRowCellValue(RowIndex, GridView.Columns("ID"))
         FrmBTransBalance.ShowDialog(Me)
+        FrmBTransBalance.Dispose()
 
         ShowGjtemp()
     End Sub
