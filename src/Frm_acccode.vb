@@ -13,6 +13,7 @@ Public Class Frm_acccode
     ''' </summary>
     Dim mCanopen As String = "Y", mCanadd As String = "Y", mCanedit As String = "Y", mCandelete As String = "Y", mCanprint As String = "Y", mCandesign As String = "Y"
     Dim mFormtext As String = ""
+    Dim mAcclevel As Decimal
     Dim mErrorMsg As String = "ไม่สามารถจัดการข้อมูล เนื่องจาก "
     Dim mAddMsg As String = "ต้องการบันทึกข้อมูลนี้หรือไม่ ? "
     Dim mEditMsg As String = "ต้องการแก้ไขข้อมูลนี้หรือไม่ ? "
@@ -633,12 +634,16 @@ Public Class Frm_acccode
         End If
     End Sub
 
+    Private Sub TxtAcclevel_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtAcclevel.Enter
+        mAcclevel = TxtAcclevel.Value
+    End Sub
+
     ''' <summary>
     ''' Changing the level changes which level a parent must have, so the parent code, parent name
-    ''' and type are reset. This runs on every exit from the field, even when the level is
-    ''' unchanged.
+    ''' and type are reset. Leaving the field with the level it had on entry keeps them.
     ''' </summary>
     Private Sub TxtAcclevel_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtAcclevel.Leave
+        If TxtAcclevel.Value = mAcclevel Then Exit Sub
         TxtAccmaincode.Text = ""
         TxtAccmaindes.Text = ""
         ComboAccworktype.SelectedIndex = 0

@@ -35,12 +35,26 @@ Public Class AcccodeTests
                Assert.Equal("", f.TxtAcccode.Text)
                AddAccount(f, "1000", "ซ้ำ", 1, 1, "")
                Assert.Equal("ช้อมูลซ้ำ โปรดตรวจสอบ !", LastMessage())
+               ' Passing through the level field of a loaded account keeps its parent; a new level drops it.
+               f.TxtAcccode.Text = "1100"
+               LeaveControl(f.TxtAcccode)
+               EnterControl(f.TxtAcclevel)
+               LeaveControl(f.TxtAcclevel)
+               Answer(DialogResult.Yes)
+               PressKey(f, Keys.F2)
+               f.TxtAcccode.Text = "1100"
+               LeaveControl(f.TxtAcccode)
+               EnterControl(f.TxtAcclevel)
+               f.TxtAcclevel.Value = 3
+               LeaveControl(f.TxtAcclevel)
+               Assert.Equal("", f.TxtAccmaindes.Text)
            End Sub)
         Assert.Equal("1000", Sql("Select Accmaincode From Acccode Where Acccode='1100'"))
         Assert.Equal("สินทรัพย์", Sql("Select Accmaindes From Acccode Where Acccode='1100'"))
         Assert.Equal(2, CInt(Sql("Select Acclevel From Acccode Where Acccode='1100'")))
         Assert.Equal("สินทรัพย์", Sql("Select Accdes From Acccode Where Acccode='1000'"))
         Assert.Equal(2L, Sql("Select Count(*) From Logdata Where Formname='Frm_acccode' And Action='A'"))
+        Assert.Equal(1L, Sql("Select Count(*) From Logdata Where Formname='Frm_acccode' And Action='E'"))
     End Sub
 
     <Fact>

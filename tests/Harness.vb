@@ -177,6 +177,11 @@ Public Module Harness
 End Module
 
 Public Module Gestures
+    ''' <summary>The user enters the control (its Enter event).</summary>
+    Public Sub EnterControl(ByVal c As Control)
+        GetType(Control).GetMethod("OnEnter", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>The user leaves the control (its Leave event).</summary>
     Public Sub LeaveControl(ByVal c As Control)
         GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
