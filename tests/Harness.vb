@@ -55,6 +55,13 @@ Public Module Harness
         mReady.WaitOne()
     End Sub
 
+    ''' <summary>Ends the UI thread's loop, so that the process does not cut off a paint as it exits.</summary>
+    Public Sub StopUi()
+        If mUiThread Is Nothing Then Exit Sub
+        mHost.BeginInvoke(New Action(AddressOf Application.ExitThread))
+        mUiThread.Join(TimeSpan.FromSeconds(30))
+    End Sub
+
     Public ReadOnly DialogFailures As New List(Of Exception)
     Private ReadOnly mDialogs As New List(Of KeyValuePair(Of Type, Action(Of Form)))
 
@@ -292,3 +299,16 @@ Public Module Reports
         Next
     End Sub
 End Module
+
+''' <summary>The UI tests share one UI thread, which stops when the last of them is done.</summary>
+<CollectionDefinition("UI")>
+Public Class UiCollection
+    Implements ICollectionFixture(Of UiThreadStop)
+End Class
+
+Public Class UiThreadStop
+    Implements IDisposable
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopUi()
+    End Sub
+End Class
